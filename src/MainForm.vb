@@ -23,24 +23,32 @@ Public Class MainForm
         Me.Icon = My.Resources.TrayIcon
     End Sub
 
+    Private Sub MainForm_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        Try
+            LoadSettings()
+
+            ' The module's dialog, not Form.ShowDialog: this form is already visible.
+            OtherMethods.ShowDialog()
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, MyResources.GetValue("Error"))
+        End Try
+    End Sub
+
 End Class
 
+Namespace My.Resources
 ''' <summary>
 ''' Strongly typed access to the embedded resources. Each property looks its item up by a fixed
 ''' name, so renaming a resource means changing the matching string here.
 ''' </summary>
 <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "16.0.0.0"),
  Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>
-Friend Class Resources
-    Private Shared resourceMan As Global.System.Resources.ResourceManager
-    Private Shared resourceCulture As Global.System.Globalization.CultureInfo
-
-    Friend Sub New()
-        MyBase.New()
-    End Sub
+Friend Module Resources
+    Private resourceMan As Global.System.Resources.ResourceManager
+    Private resourceCulture As Global.System.Globalization.CultureInfo
 
     <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>
-    Friend Shared ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
+    Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
         Get
             ' The manager is created on first use and then cached. There is no lock, so two
             ' threads may each create one and the last assignment is kept.
@@ -55,7 +63,7 @@ Friend Class Resources
     End Property
 
     <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>
-    Friend Shared Property Culture() As Global.System.Globalization.CultureInfo
+    Friend Property Culture() As Global.System.Globalization.CultureInfo
         Get
             ' Nothing means lookups use the current UI culture.
             Return resourceCulture
@@ -65,7 +73,7 @@ Friend Class Resources
         End Set
     End Property
 
-    Friend Shared ReadOnly Property CDC() As Bitmap
+    Friend ReadOnly Property CDC() As Bitmap
         Get
             ' GetObject returns Nothing for an unknown name, and the cast then passes Nothing on
             ' instead of throwing.
@@ -74,35 +82,35 @@ Friend Class Resources
         End Get
     End Property
 
-    Friend Shared ReadOnly Property CDC_Disabled_DTE() As Bitmap
+    Friend ReadOnly Property CDC_Disabled_DTE() As Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("CDC_Disabled_DTE", resourceCulture)
             Return CType(obj, Bitmap)
         End Get
     End Property
 
-    Friend Shared ReadOnly Property logo() As Bitmap
+    Friend ReadOnly Property logo() As Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("logo", resourceCulture)
             Return CType(obj, Bitmap)
         End Get
     End Property
 
-    Friend Shared ReadOnly Property RS232() As Bitmap
+    Friend ReadOnly Property RS232() As Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("RS232", resourceCulture)
             Return CType(obj, Bitmap)
         End Get
     End Property
 
-    Friend Shared ReadOnly Property SSP() As Bitmap
+    Friend ReadOnly Property SSP() As Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("SSP", resourceCulture)
             Return CType(obj, Bitmap)
         End Get
     End Property
 
-    Friend Shared ReadOnly Property TrayIcon() As Icon
+    Friend ReadOnly Property TrayIcon() As Icon
         Get
             ' MainForm uses this as its window icon. A resource of another type makes the cast
             ' throw InvalidCastException.
@@ -110,4 +118,5 @@ Friend Class Resources
             Return CType(obj, Icon)
         End Get
     End Property
-End Class
+End Module
+End Namespace

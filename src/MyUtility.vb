@@ -526,4 +526,45 @@ Module MyUtility
         End Try
     End Function
 
+    ' **************************************************************************************
+    ' Load settings
+    ' *************
+    '
+    ' PURPOSE
+    ' Sets the data folder and the config files, and reads the saved values back before the
+    ' setup wizard opens. A missing file leaves its value empty.
+    '
+    ' HISTORY
+    '
+    ' **************************************************************************************
+    Public Sub LoadSettings()
+        Dim sErr As String = ""
+        Dim [aS] As New AssemblyInfo
+
+        msAppTitle = MyResources.GetValue(ResourceName.String_Title)
+        msAppVer = [aS].Version
+        vVIDs = Split("05E0|0A5F|", "|")
+
+        msDataPath = AppDataPath() & [aS].AsmName & "\"
+        Directory.CreateDirectory(msDataPath)
+
+        msConfigFile_COM = msDataPath & "COM.txt"
+        msConfigFile_AutoStart = msDataPath & "AutoStart.txt"
+        msConfigFile_AutoSelectCOM = msDataPath & "AutoSelectCOM.txt"
+        msConfigFile_Mode = msDataPath & "Mode.txt"
+        msConfigFile_Encoder = msDataPath & "Encoder.txt"
+        msConfigFile_Log = msDataPath & "Log.txt"
+        msConfigFile_Suffix = msDataPath & "Suffix.txt"
+        msConfigFile_SendData = msDataPath & "SendData.txt"
+
+        msCurrentCOM = Replace(GetDataFromTextFile(msConfigFile_COM, sErr), vbCrLf, "")
+        msAutoStart = Replace(GetDataFromTextFile(msConfigFile_AutoStart, sErr), vbCrLf, "")
+        msAutoCOM = Replace(GetDataFromTextFile(msConfigFile_AutoSelectCOM, sErr), vbCrLf, "")
+        msMode = Replace(GetDataFromTextFile(msConfigFile_Mode, sErr), vbCrLf, "")
+        msEncoder = Replace(GetDataFromTextFile(msConfigFile_Encoder, sErr), vbCrLf, "")
+        msLog = Replace(GetDataFromTextFile(msConfigFile_Log, sErr), vbCrLf, "")
+        msAddSuffixKey = Replace(GetDataFromTextFile(msConfigFile_Suffix, sErr), vbCrLf, "")
+        msSendDataMode = Replace(GetDataFromTextFile(msConfigFile_SendData, sErr), vbCrLf, "")
+    End Sub
+
 End Module

@@ -121,7 +121,7 @@ Public Class PopupForm
       If msSuffix = "" Then 'Default
         cboSuffix.SelectedIndex = 0
       ElseIf msSuffix = "Enter" Then
-        cboSuffix.SelectedIndex = 0
+        cboSuffix.SelectedIndex = 1
       ElseIf msSuffix = "Tab" Then
         cboSuffix.SelectedIndex = 2
       Else
