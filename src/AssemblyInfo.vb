@@ -104,7 +104,7 @@ Public Class AssemblyInfo
 
             If (dBuildDate > Date.Now) Or (ver.Build < 730) Or (ver.Revision = 0) Then
 
-                dBuildDate = File.GetLastWriteTime(myType.Assembly.ToString) 'Returns the time in Date/Time format that the file was last saved, i.e. when it was built.
+                dBuildDate = File.GetLastWriteTime(myType.Assembly.Location) 'Returns the time in Date/Time format that the file was last saved, i.e. when it was built.
             End If
             Return dBuildDate
         End Get

@@ -113,7 +113,7 @@ Module MyUtility
                     Dim unit2 As String() = units(4).Split(New Char() {"_"c})
                     Dim vid As String = unit2(0)
 
-                    For nVIDCount = 0 To UBound(vVIDs) - 1
+                    For nVIDCount = 0 To UBound(vVIDs)
                         sVID = vVIDs(nVIDCount)
 
                         ' The VID may appear anywhere in the DeviceID, not only in one field.
@@ -123,7 +123,7 @@ Module MyUtility
                             ' "COM" alone is 3 characters, so a port number is required. "COM3"
                             ' (4) passes, and the "" from a name without brackets is skipped.
                             If sCOM.Length > 3 Then ' Add COM
-                                If InStr(sComList, sComList & "" & sCOM & vbCrLf) = 0 Then
+                                If InStr(sComList, sCOM & vbCrLf) = 0 Then
                                     ' Every entry ends in CRLF, so splitting the result on CRLF
                                     ' leaves an empty last item.
                                     sComList += "" & sCOM & vbCrLf
@@ -137,7 +137,7 @@ Module MyUtility
                         ' Here only the text before the first "&" is searched for a VID.
                         sMacID = units(0).ToString
 
-                        For nVIDCount = 0 To UBound(vVIDs) - 1
+                        For nVIDCount = 0 To UBound(vVIDs)
 
                             sVID = vVIDs(nVIDCount)
 
@@ -145,7 +145,7 @@ Module MyUtility
                                 sCOM = GetStringInsideBrackets(sName)
 
                                 If sCOM.Length > 3 Then ' Add COM
-                                    If InStr(sComList, sComList & "" & sCOM & vbCrLf) = 0 Then
+                                    If InStr(sComList, sCOM & vbCrLf) = 0 Then
                                         sComList += "" & sCOM & vbCrLf
                                     End If
                                 End If
@@ -274,12 +274,15 @@ Module MyUtility
 
             ' Start cmd shell
             p.Start()
+            ' Error output is drained in the background, so a full pipe can't block the child.
+            p.BeginErrorReadLine()
 
             ' Get reply
             sReturn = p.StandardOutput.ReadToEnd()
 
             ' Wait for exit
             p.WaitForExit()
+            p.Dispose()
         Catch ex As Exception
             ' If the program cannot be started, the result is "" and sErr holds the message.
             sErr = ex.Message
@@ -444,7 +447,7 @@ Module MyUtility
                                     ByRef sErr As String) As Boolean
         ' sErr is only set on failure. On success it keeps whatever the caller passed in.
         Dim bSuccess As Boolean = False
-        Dim fs As FileStream
+        Dim fs As FileStream = Nothing
         Dim sw As StreamWriter
 
         Try
@@ -466,6 +469,7 @@ Module MyUtility
             bSuccess = True
         Catch ex As Exception
             sErr = ex.Message
+            If Not fs Is Nothing Then fs.Close()
         End Try
 
         ' Return result
@@ -489,6 +493,7 @@ Module MyUtility
                                         ByRef sErr As String) As String
         Dim sData As String = ""
         Dim sReturn As String = ""
+        Dim sr As StreamReader = Nothing
 
         ' Initialise variables
         sErr = ""
@@ -502,7 +507,7 @@ Module MyUtility
             ' Check if exists
             If File.Exists(sFileName) Then
                 ' Read file
-                Dim sr As StreamReader = File.OpenText(sFileName)
+                sr = File.OpenText(sFileName)
 
                 ' Read data
                 While sr.Peek() <> -1
@@ -523,6 +528,7 @@ Module MyUtility
             GetDataFromTextFile = sData
         Catch ex As Exception
             sErr = ex.Message
+            If Not sr Is Nothing Then sr.Close()
         End Try
     End Function
 
@@ -543,7 +549,7 @@ Module MyUtility
 
         msAppTitle = MyResources.GetValue(ResourceName.String_Title)
         msAppVer = [aS].Version
-        vVIDs = Split("05E0|0A5F|", "|")
+        vVIDs = Split("05E0|0A5F", "|")
 
         msDataPath = AppDataPath() & [aS].AsmName & "\"
         Directory.CreateDirectory(msDataPath)

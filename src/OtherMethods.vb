@@ -42,6 +42,7 @@ Module OtherMethods
         bClose = (PF.DialogResult = System.Windows.Forms.DialogResult.Abort)
 
         ' Release 
+        PF.Dispose()
         PF = Nothing
 
         ' Exit    

@@ -371,6 +371,7 @@ Public Class PopupForm
       Delay(1000)
 
       SerialPort1.Close()
+      Return True
     Catch ex As Exception
       sErr = ex.Message
       Try
@@ -405,6 +406,7 @@ Public Class PopupForm
       sRet = msTemp
 
       SerialPort1.Close()
+      Return True
     Catch ex As Exception
       sErr = ex.Message
       Try

@@ -5,6 +5,7 @@ Public Class PortTests
         sPortsClass & vbTab & "USB Serial Device (COM3)" & vbTab & "USB\VID_05E0&PID_1701\S123",
         sPortsClass & vbTab & "Standard Serial over Bluetooth link (COM12)" & vbTab & "BTHENUM\{00001101-0000-1000-8000-00805F9B34FB}_LOCALMFG&000F\7&2B3C&0&0A5F1234ABCD_C00000000",
         sPortsClass & vbTab & "Other USB Serial (COM5)" & vbTab & "USB\VID_1234&PID_5678\X1",
+        sPortsClass & vbTab & "USB Serial Device (COM4)" & vbTab & "USB\VID_0A5F&PID_1900\S4",
         "{4d36e96f-e325-11ce-bfc1-08002be10318}" & vbTab & "Scanner Mouse (COM8)" & vbTab & "USB\VID_05E0&PID_0001\M1"}
     Private ReadOnly sNoDeviceID As String = sPortsClass & vbTab & "Broken (COM9)"
 
@@ -16,7 +17,7 @@ Public Class PortTests
 
             File.WriteAllLines(sDeviceFile, vDevices)
             pf.cmdUse.PerformClick()
-            Assert.Equal({"COM3", "COM12"}, pf.cboCOM.Items.Cast(Of String)().ToArray())
+            Assert.Equal({"COM3", "COM12", "COM4"}, pf.cboCOM.Items.Cast(Of String)().ToArray())
 
             File.WriteAllLines(sDeviceFile, {sNoDeviceID})
             Dim sBox As String = AnswerMsgBox(DialogResult.OK, Sub() pf.cmdUse.PerformClick())

@@ -116,6 +116,9 @@ Public Class StartTests
 
         Assert.Matches("^1\.0\.\d+\.\d+$", ai.Version)
         Assert.InRange(ai.BuildDate, dBuilt.AddMinutes(-10), dBuilt.AddMinutes(10))
+        ' A fixed version carries no date: the build date is then the time the file was written.
+        Dim dTestsBuilt As DateTime = File.GetLastWriteTime(GetType(StartTests).Assembly.Location)
+        Assert.Equal(dTestsBuilt, New AssemblyInfo(GetType(StartTests)).BuildDate)
         For Each sValue As String In {ai.Title, ai.Company, ai.Product, ai.Description, ai.Copyright}
             Assert.False(String.IsNullOrEmpty(sValue))
         Next
