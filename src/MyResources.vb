@@ -12,31 +12,31 @@ End Enum
 
 Public Class MyResources
     Public Shared Function GetValue(ByVal name As ResourceName) As String
-        Dim sCulture As String = ""
+        Dim sValue As String = ""
         Try
-            sCulture = CStr(My.Resources.Resources.ResourceManager.GetObject(name.ToString))
+            sValue = CStr(My.Resources.Resources.ResourceManager.GetObject(name.ToString))
         Catch ex As Exception
         End Try
-        Return sCulture
+        Return sValue
     End Function
     Public Shared Function GetValue(ByVal sName As String) As String
-        Dim sCulture As String = ""
+        Dim sValue As String = ""
         Try
-            sCulture = CStr(My.Resources.Resources.ResourceManager.GetObject(sName))
+            sValue = CStr(My.Resources.Resources.ResourceManager.GetObject(sName))
         Catch ex As Exception
         End Try
-        Return sCulture
+        Return sValue
     End Function
     Public Shared Function GetValue_EX(ByVal sName As String) As String
-        Dim sCulture As String = ""
+        Dim sValue As String = ""
         Try
-            sCulture = CStr(My.Resources.Resources.ResourceManager.GetObject(sName))
+            sValue = CStr(My.Resources.Resources.ResourceManager.GetObject(sName))
         Catch ex As Exception
             ' Only when the lookup or the string conversion throws does this return the key
             ' itself. The other overloads return "" instead.
-            sCulture = sName
+            sValue = sName
         End Try
-        Return sCulture
+        Return sValue
     End Function
 
     Public Shared Property Language() As CultureCodeName
@@ -66,7 +66,7 @@ Public Class MyResources
 
     Public Shared Function Get_Suport_Languages(ByRef sErr As String) As String
         sErr = ""
-        Dim ss As String = ""
+        Dim sLanguages As String = ""
         Try
             Dim cceResult As CultureCodeName = CultureCodeName.en_US
             Dim sCode As String = Thread.CurrentThread.CurrentUICulture.ToString(). _
@@ -74,11 +74,11 @@ Public Class MyResources
             For Each cceItem As CultureCodeName In [Enum].GetValues(GetType(CultureCodeName))
                 ' Every name ends with CRLF, so the result has a trailing line break: "en_US",
                 ' "zh_CN", "ja_JP".
-                ss = ss + cceItem.ToString + vbCrLf
+                sLanguages = sLanguages + cceItem.ToString + vbCrLf
             Next
         Catch ex As Exception
             sErr = ex.Message
         End Try
-        Return ss
+        Return sLanguages
     End Function
 End Class

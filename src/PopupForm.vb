@@ -16,7 +16,7 @@ Public Class PopupForm
   ''' <summary>
   ''' Serial replies collected by SerialPort1_DataReceived while SerchScaner waits.
   ''' </summary>
-  Private msTemp As String = ""
+  Private msReceived As String = ""
 
   Public Sub New()
 
@@ -264,7 +264,7 @@ Public Class PopupForm
       Dim iIndex As Integer = 0
       Dim sTemp As String
       Dim sResult As String = ""
-      Dim iLoop As Integer = 0
+      Dim iType As Integer = 0
 
       SystemStatus(True)
 
@@ -274,7 +274,7 @@ Public Class PopupForm
       txtTemp.Text = ""
       msCOM_List = ""
 
-      sResult = GetZebraBluetoothPort(iLoop, sErr)
+      sResult = GetZebraBluetoothPort(iType, sErr)
       ' On a search error the port list is left empty and the busy state is cleared before the
       ' message is shown.
       If sErr <> "" Then
@@ -387,7 +387,7 @@ Public Class PopupForm
     sErr = ""
     Try
       ' Clearing the buffer first keeps earlier replies out of sRet.
-      msTemp = ""
+      msReceived = ""
       sRet = ""
       ' configure port's parameters
       SerialPort1.BaudRate = 9600
@@ -403,7 +403,7 @@ Public Class PopupForm
       ' the wait is returned.
       Delay(10000)
 
-      sRet = msTemp
+      sRet = msReceived
 
       SerialPort1.Close()
       Return True
@@ -439,7 +439,7 @@ Public Class PopupForm
     Try
       ' DataReceived runs on a worker thread. Any bytes that arrive between ReadExisting and
       ' DiscardInBuffer are dropped.
-      msTemp = msTemp & SerialPort1.ReadExisting.ToString
+      msReceived = msReceived & SerialPort1.ReadExisting.ToString
       SerialPort1.DiscardInBuffer()
     Catch ex As Exception
       MsgBox(ex.Message, MsgBoxStyle.Critical, MyResources.GetValue("Error"))
