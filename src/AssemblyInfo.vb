@@ -21,13 +21,13 @@ Public Class AssemblyInfo
     'Accessible information from the Assembly class is ascertained in the following Properties.
     Public ReadOnly Property AsmName() As String
         Get
-            Return myType.Assembly.GetName.Name.ToString
+            Return myType.Assembly.GetName.Name
         End Get
     End Property
 
     Public ReadOnly Property AsmFQName() As String
         Get
-            Return myType.Assembly.GetName.FullName.ToString
+            Return myType.Assembly.GetName.FullName
         End Get
     End Property
 

@@ -68,9 +68,6 @@ Public Class MyResources
         sErr = ""
         Dim sLanguages As String = ""
         Try
-            Dim cceResult As CultureCodeName = CultureCodeName.en_US
-            Dim sCode As String = Thread.CurrentThread.CurrentUICulture.ToString(). _
-                          Replace("-", "_")
             For Each cceItem As CultureCodeName In [Enum].GetValues(GetType(CultureCodeName))
                 ' Every name ends with CRLF, so the result has a trailing line break: "en_US",
                 ' "zh_CN", "ja_JP".

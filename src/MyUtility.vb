@@ -110,9 +110,6 @@ Module MyUtility
                 ' DeviceID with five or more "&" parts counts as Bluetooth. With nType 2 such a
                 ' device falls through to the classic branch below.
                 If units.Length > 4 And (nType = 0 Or nType = 1) Then ' Check for Bluetooth
-                    Dim unit2 As String() = units(4).Split(New Char() {"_"c})
-                    Dim vid As String = unit2(0)
-
                     For nVIDCount = 0 To UBound(vVIDs)
                         sVID = vVIDs(nVIDCount)
 
@@ -126,7 +123,7 @@ Module MyUtility
                                 If InStr(sComList, sCOM & vbCrLf) = 0 Then
                                     ' Every entry ends in CRLF, so splitting the result on CRLF
                                     ' leaves an empty last item.
-                                    sComList += "" & sCOM & vbCrLf
+                                    sComList += sCOM & vbCrLf
                                 End If
                             End If
                         End If
@@ -135,7 +132,7 @@ Module MyUtility
                     ' Split always returns at least one part, so this test only filters on nType.
                     If units.Length >= 1 And (nType = 0 Or nType = 2) Then ' Check for claassic COM port
                         ' Here only the text before the first "&" is searched for a VID.
-                        sMacID = units(0).ToString
+                        sMacID = units(0)
 
                         For nVIDCount = 0 To UBound(vVIDs)
 
@@ -146,7 +143,7 @@ Module MyUtility
 
                                 If sCOM.Length > 3 Then ' Add COM
                                     If InStr(sComList, sCOM & vbCrLf) = 0 Then
-                                        sComList += "" & sCOM & vbCrLf
+                                        sComList += sCOM & vbCrLf
                                     End If
                                 End If
                             End If
@@ -178,7 +175,6 @@ Module MyUtility
     Function GetComPortType(ByVal sSourceCOMName As String,
                             ByRef sErr As String) As Integer
         Dim nReturn As Integer = 0
-        Dim sMacID As String = ""
         Dim sName As String = ""
         Dim sDeviceID As String = ""
         ' nType is never changed in this function, so both branches stay open. The type is decided
@@ -199,9 +195,6 @@ Module MyUtility
                 Dim units As String() = sDeviceID.Split(New Char() {"&"c})
 
                 If units.Length > 4 And (nType = 0 Or nType = 1) Then ' Check for Bluetooth
-                    Dim unit2 As String() = units(4).Split(New Char() {"_"c})
-                    Dim vid As String = unit2(0)
-
                     ' The match is exact but ignores case. "com3" matches "(COM3)", but "COM3"
                     ' does not match "(COM31)". A device without brackets gives "", so an empty
                     ' name matches it.
@@ -213,8 +206,6 @@ Module MyUtility
                     End If
                 Else
                     If units.Length >= 1 And (nType = 0 Or nType = 2) Then ' Check for claassic COM port
-                        sMacID = units(0).ToString
-
                         If (sSourceCOMName.ToUpper = GetStringInsideBrackets(sName).ToUpper) Then ' Check if Bluetooth device
                             nReturn = 2
                             Exit Try
@@ -466,7 +457,6 @@ Module MyUtility
 
             ' Relase Memory
             sw = Nothing
-            bSuccess = True
         Catch ex As Exception
             sErr = ex.Message
             If Not fs Is Nothing Then fs.Close()
@@ -514,7 +504,7 @@ Module MyUtility
                     sReturn = sr.ReadLine
                     ' Lines are rejoined with CRLF, so the result always ends in CRLF and LF-only
                     ' files come back with CRLF.
-                    sData = "" & sData & sReturn & vbCrLf
+                    sData = sData & sReturn & vbCrLf
                 End While
 
                 ' Close file

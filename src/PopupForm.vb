@@ -419,9 +419,6 @@ Public Class PopupForm
 
   Private Sub Button1_Click(sender As Object, e As EventArgs)
     Dim sErr As String = ""
-    Dim iIndex As Integer = 0
-    Dim sTemp As String = ""
-    Dim iLoop As Integer = 0
 
     Try
       CMDShell(Environment.GetFolderPath(Environment.SpecialFolder.System) & "\DevicePairingWizard.exe", "", sErr)
@@ -435,11 +432,10 @@ Public Class PopupForm
   End Sub
 
   Private Sub SerialPort1_DataReceived(sender As Object, e As IO.Ports.SerialDataReceivedEventArgs) Handles SerialPort1.DataReceived
-    Dim sOut As String = ""
     Try
       ' DataReceived runs on a worker thread. Any bytes that arrive between ReadExisting and
       ' DiscardInBuffer are dropped.
-      msReceived = msReceived & SerialPort1.ReadExisting.ToString
+      msReceived = msReceived & SerialPort1.ReadExisting
       SerialPort1.DiscardInBuffer()
     Catch ex As Exception
       MsgBox(ex.Message, MsgBoxStyle.Critical, MyResources.GetValue("Error"))
@@ -490,10 +486,7 @@ Public Class PopupForm
 
   Private Sub PopupForm_Load(sender As Object, e As EventArgs) Handles Me.Load
     Try
-      Dim [aS] As New AssemblyInfo
-
       Me.Text = Me.Text & "(" & MyResources.GetValue("Ver") & msAppVer & ")"
-      [aS] = Nothing
 
       cmdAddBT.Visible = False
       LinkLabel_AddBT.Visible = False
