@@ -535,13 +535,13 @@ Module MyUtility
     ' **************************************************************************************
     Public Sub LoadSettings()
         Dim sErr As String = ""
-        Dim [aS] As New AssemblyInfo
+        Dim aiAssembly As New AssemblyInfo
 
         msAppTitle = MyResources.GetValue(ResourceName.String_Title)
-        msAppVer = [aS].Version
+        msAppVer = aiAssembly.Version
         vVIDs = Split("05E0|0A5F", "|")
 
-        msDataPath = AppDataPath() & [aS].AsmName & "\"
+        msDataPath = AppDataPath() & aiAssembly.AsmName & "\"
         Directory.CreateDirectory(msDataPath)
 
         msConfigFile_COM = msDataPath & "COM.txt"
